@@ -8,8 +8,8 @@ Imports ISH.BLL.Extensions
 Imports ISH.PlugInLib
 Imports ISH.ISHGeometrics
 Imports ISH.RKVView.CommonUIControls.Tools
-<PlugInInfo(ProvidedName, False, ProvidedName),
- SecurityInfo({ProvidedName})>
+<PlugInInfo(APZuwMain.ProvidedName, False, APZuwMain.ProvidedName),
+ SecurityInfo({APZuwMain.ProvidedName})>
 Public Class APZuwMain
 
     Inherits AbstractPlugInUC
