@@ -130,6 +130,7 @@ Public Class APZuwMain
         End If
     End Sub
     Private Sub ContainerFormClosing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs)
+        CloseAllReportWindows()
     End Sub
     Private Sub ActiveProjectChanged(ByVal sender As Object, ByVal e As XMLStructure.ActiveProjectChangedEventArgs)
         CheckDataSource()
@@ -164,6 +165,7 @@ Public Class APZuwMain
             Next
             m_ImageCache.Clear()
             m_SelectCache.Clear()
+            UpdateReportWindows()
             ' Only a selection of exactly one element is processed. No selection or several
             ' elements leave the label and text boxes unchanged.
             If Not Elements Is Nothing AndAlso Elements.Count = 1 Then
@@ -538,6 +540,7 @@ Public Class APZuwMain
 
             'Delegates registrieren
             RegisterExternalDelegate()
+            UpdateReportWindows()
             SetAlleTuerenInList()
             ' Rechte
             Dim RKVID As String() = BLL.Common.ObjectKeyProvider.GetLiegIds_FromROOMs_Arr
@@ -574,6 +577,14 @@ Public Class APZuwMain
     ''' <param name="e"></param>
     ''' <remarks></remarks>
     Private Sub Reports_Click(sender As Object, e As EventArgs)
+        Dim frm As New BLL.LROOE.FReports(ProvidedName)
+        m_ReportWindows.Add(frm.ID, frm)
+        AddHandler frm.FormClosing, AddressOf ReportFormClosing
+        AddHandler frm.ArrangeRequested, AddressOf ArrangeReportWindows
+        AddHandler frm.MinimizeRequested, AddressOf MinimizeWindows
+        AddHandler frm.RestoreRequested, AddressOf RestoreWindows
+        UpdateReportWindows()
+        frm.Show()
     End Sub
 
 

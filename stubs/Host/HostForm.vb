@@ -19,8 +19,9 @@ Public Class HostForm
     Public ReadOnly Property Manager As New PlugInManager
     Public ReadOnly Property DrawingView As New ListBox With {.Name = "lstDrawing", .Dock = DockStyle.Fill, .SelectionMode = SelectionMode.MultiExtended, .IntegralHeight = False}
     Public Property PlugIn As AbstractPlugInUC
+    ''' <summary>The data source that the plug-in's setting names.</summary>
+    Public ReadOnly Property DataSourceName As String
     Private ReadOnly m_PlugInType As Type
-    Private ReadOnly m_DataSourceName As String
     Private m_Updating As Boolean
 
     ''' <summary>A drawing object in the view, with the labels published for it.</summary>
@@ -37,7 +38,7 @@ Public Class HostForm
         Dim asm = Assembly.LoadFrom(If(plugInPath, IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "ISHPlugIn.dll")))
         m_PlugInType = PlugInManager.FindPlugIn(asm)
         Dim settings = asm.GetTypes().First(Function(t) GetType(ApplicationSettingsBase).IsAssignableFrom(t))
-        m_DataSourceName = CStr(DirectCast(settings.GetProperty("Default").GetValue(Nothing), ApplicationSettingsBase)("DataSource"))
+        DataSourceName = CStr(DirectCast(settings.GetProperty("Default").GetValue(Nothing), ApplicationSettingsBase)("DataSource"))
         ReloadProject()
         Size = New Size(480, 520)
         Dim menu As New MenuStrip
@@ -60,7 +61,7 @@ Public Class HostForm
 
     ''' <summary>A new active project with the plug-in's data source.</summary>
     Public Sub ReloadProject()
-        XMLProject.ActiveProject = New XMLProject("Demo", m_DataSourceName)
+        XMLProject.ActiveProject = New XMLProject("Demo", DataSourceName)
     End Sub
 
     Public Sub OpenDrawing(path As String)
