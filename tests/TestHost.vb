@@ -55,7 +55,8 @@ Public MustInherit Class PlugInTest
     Protected Sub SelectInView(ParamArray rkvIds As String())
         Host.DrawingView.ClearSelected()
         For i = 0 To Host.DrawingView.Items.Count - 1
-            If rkvIds.Any(Function(id) Host.DrawingView.Items(i).ToString().StartsWith(id & " ")) Then Host.DrawingView.SetSelected(i, True)
+            Dim item = Host.DrawingView.Items(i).ToString()
+            If rkvIds.Any(Function(id) item.StartsWith(id & " ")) Then Host.DrawingView.SetSelected(i, True)
         Next
     End Sub
 
