@@ -134,7 +134,7 @@ Namespace ISH
             table.DefaultView.RowFilter = If(text = "", "", String.Join(" OR ",
                 columns.Select(Function(c) String.Format("Convert([{0}], 'System.String') LIKE '%{1}%'", c.DataPropertyName, text))))
             If FilterLabel IsNot Nothing Then
-                FilterLabel.Text = If(table.DefaultView.Count = 0, "keine Daten gefunden!", table.DefaultView.Count & " Einträge")
+                FilterLabel.Text = If(table.DefaultView.Count = 0, "keine Daten gefunden!", "Anzahl: " & table.DefaultView.Count)
             End If
         End Sub
     End Class
