@@ -12,6 +12,7 @@ if [ ! -f "$data/PG_VERSION" ]; then
   su postgres -c "$bin/initdb -D '$data' -A trust -U postgres -E UTF8 --no-locale" >/dev/null
 fi
 if ! su postgres -c "$bin/pg_ctl -D '$data' status" >/dev/null 2>&1; then
+  rm -f "$data/postmaster.pid" "/tmp/.s.PGSQL.$port.lock"  # left by a server that was killed
   su postgres -c "$bin/pg_ctl -D '$data' -l '$data/log' -w -o '-p $port -k /tmp -c listen_addresses=127.0.0.1' start" >/dev/null
 fi
 export PGCLIENTENCODING=UTF8 PGOPTIONS="-c client_min_messages=warning"
