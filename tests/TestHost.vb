@@ -7,8 +7,8 @@ Imports LROOESecure
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 ''' <summary>
-''' Each test starts the host with the plug-in on the test drawing, on freshly loaded test data, and closes all at
-''' its end.
+''' Each test starts the host with the plug-in on the test drawing, on freshly loaded test data, and closes all and
+''' removes its data at its end.
 ''' </summary>
 Public MustInherit Class PlugInTest
     Implements IDisposable
@@ -27,6 +27,7 @@ Public MustInherit Class PlugInTest
 
     Public Sub Dispose() Implements IDisposable.Dispose
         LROOESecurityProvider.DeniedRead.Clear()
+        Db.ExcecuteNonQuery(String.Join(vbLf, IO.File.ReadLines(Path("testdata.sql")).Where(Function(l) l.StartsWith("delete"))))
         For Each f In Application.OpenForms.Cast(Of Form)().ToList()
             f.Close()
         Next

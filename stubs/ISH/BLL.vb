@@ -108,6 +108,7 @@ Namespace ISH.BLL.LROOE
 
         Public Sub New(providedName As String)
             Text = "Berichte " & providedName
+            Size = New Size(480, 320)
             Dim bar As New FlowLayoutPanel With {.Dock = DockStyle.Top, .Height = 30}
             bar.Controls.Add(NewButton("cmdArrange", "Anordnen", Sub() RaiseEvent ArrangeRequested(Me, EventArgs.Empty)))
             bar.Controls.Add(NewButton("cmdMinimize", "Alle minimieren", Sub() RaiseEvent MinimizeRequested(Me, EventArgs.Empty)))
