@@ -66,7 +66,7 @@ Public Class HostForm
 
     Public Sub OpenDrawing(path As String)
         Manager.OpenDrawing(path)
-        AddHandler XMLDoc.CurrentXMLDoc.GraphDoc.SelectionChanged, Sub() ShowObjects()
+        AddHandler XMLDoc.CurrentXMLDoc.GraphDoc.SelectionChanged, Sub() ShowSelection()
         Text = "Host - " & IO.Path.GetFileName(path)
         ShowObjects()
     End Sub
@@ -88,17 +88,24 @@ Public Class HostForm
 
     ''' <summary>Lists the drawing's objects with their labels and its selection.</summary>
     Public Sub ShowObjects()
-        Dim doc = XMLDoc.CurrentXMLDoc.GraphDoc
-        m_Updating = True
         DrawingView.BeginUpdate()
         DrawingView.Items.Clear()
-        For Each el In doc.GraphObjects
+        For Each el In XMLDoc.CurrentXMLDoc.GraphDoc.GraphObjects
             Dim labels = Manager.Published.Values.Where(Function(d) d.ContainsKey(el.RKVId)).SelectMany(Function(d) d(el.RKVId).Values).
                 Where(Function(p) Not p.Name.EndsWith("OhnePlatzhalter")).Select(Function(p) CStr(p.Value))
             DrawingView.Items.Add(New ViewItem With {.Element = el, .Label = String.Join(" | ", labels)})
-            If doc.Selection.Contains(el) Then DrawingView.SetSelected(DrawingView.Items.Count - 1, True)
         Next
         DrawingView.EndUpdate()
+        ShowSelection()
+    End Sub
+
+    ''' <summary>Marks the drawing's selection in the view; the list and its scroll position stay.</summary>
+    Private Sub ShowSelection()
+        Dim selection = XMLDoc.CurrentXMLDoc.GraphDoc.Selection
+        m_Updating = True
+        For i = 0 To DrawingView.Items.Count - 1
+            DrawingView.SetSelected(i, selection.Contains(DirectCast(DrawingView.Items(i), ViewItem).Element))
+        Next
         m_Updating = False
     End Sub
 
