@@ -193,12 +193,11 @@ Public Class APZuwMain
                         If (dt.Rows.Count > 0) Then
                             sqlRKVID = Element.RKVId + "   TSNR:" + dt.Rows(0)("tuersnr").ToString + "   Nutzung:" + dt.Rows(0)("nutzung").ToString
                             lbRKVID.Text = sqlRKVID
-                            ' cmdSave_Click uses this Tag as the workplace key. When no room is
-                            ' found it is the empty string.
+                            ' cmdSave_Click uses this Tag as the workplace key.
                             lbRKVID.Tag = Element.RKVId
                         Else
                             lbRKVID.Text = "Kein Raum gefunden"
-                            lbRKVID.Tag = ""
+                            lbRKVID.Tag = Element.RKVId
                         End If
 
                         tbKlappe.Enabled = True
@@ -469,15 +468,15 @@ Public Class APZuwMain
 
     End Sub
     ''' <summary>
-    ''' Exceptions are logged and not rethrown; callers carry on, including their success message
-    ''' and reload.
+    ''' Exceptions are shown and rethrown, so callers skip their success message and reload.
     ''' </summary>
     Private Sub Speichern(ByVal RKVID As String, ByVal Klappe As String, ByVal PcName As String, ByVal Anmerkung As String)
         Try
             DBLayer.InsertUpdateAPZuweisung(m_datasource, RKVID, Klappe, m_uid, PcName, Anmerkung)
             cmdSave.Enabled = False
         Catch ex As Exception
-            LogHandler.LogError(GetType(APZuwMain), "Fehler beim Speichern", ex)
+            LogHandler.ShowError(GetType(APZuwMain), "Fehler beim Speichern", ex)
+            Throw
         End Try
 
     End Sub
@@ -754,8 +753,8 @@ Public Class APZuwMain
                         If dt.Rows.Count > 0 Then
 
                             ' A name is set only for persons whose perstype equals 10, the same
-                            ' value the grid filter uses.
-                            If dr_Anzeige("perstype") = DOC_WID_ITEM Then
+                            ' value the grid filter uses; an employee without person record has none.
+                            If Not IsDBNull(dr_Anzeige("perstype")) AndAlso dr_Anzeige("perstype") = DOC_WID_ITEM Then
                                 If Not IsDBNull(dt.Rows(0)("ausdat")) Or dt.Rows(0)("ausdat").ToString.Length > 0 Then
                                     MitarbeiterName = dt.Rows(0)("ident").ToString + " (Austritt" & dt.Rows(0)("ausdat") & ")"
                                 Else
@@ -842,6 +841,7 @@ Public Class APZuwMain
             Dim frmAPNV As New FAPNichtVorhanden(m_datasource)
             frmAPNV.Icon = System.Drawing.Icon.FromHandle(My.Resources.PlugInIcon.GetHicon)
             frmAPNV.ShowDialog()
+            frmAPNV.Dispose()
 
         Catch ex As Exception
             LogHandler.ShowError(GetType(APZuwMain), "Fehler beim Öffnen " + ex.Message, ex)

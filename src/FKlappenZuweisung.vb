@@ -110,12 +110,11 @@ Public Class FKlappenZuweisung
     Private Sub Speichern(ByVal RKVID As String, ByVal Klappe As String, ByVal PCName As String, ByVal Anmerkung As String)
         Try
             DBLayer.InsertUpdateAPZuweisung(m_ds, RKVID, Klappe, m_uid, PCName, Anmerkung)
-            ' Shown only when the save call returns without an exception; failures are logged,
-            ' with no message.
+            ' Shown only when the save call returns without an exception; failures are shown as an error.
             MsgBox("Speichern erfolgreich", MsgBoxStyle.Information)
 
         Catch ex As Exception
-            ISH.LogHandler.LogError(GetType(APZuwMain), "Fehler beim Speichern", ex)
+            ISH.LogHandler.ShowError(GetType(APZuwMain), "Fehler beim Speichern", ex)
 
         End Try
     End Sub

@@ -45,6 +45,17 @@ Public Class PlugInTests
         Dim rows = Query("select version_id, klappe, pcname, geaendert_von from T_FM_BELEG_APKLAPPEN_ZUWEISUNG where rkv_id = '900001-001-001-001-002'").Rows
         Assert.Equal({"902", "9711", "PC-B", "1"}, rows.Cast(Of DataRow)().Single().ItemArray.Select(Function(v) v.ToString()))
         Assert.False(Find(Of Button)(Plug, "cmdSave").Enabled)
+        Find(Of TextBox)(Plug, "tbKlappe").Text = New String("9"c, 51)
+        Assert.Equal({"Fehler beim Speichern"}, WithDialogs(Sub() Find(Of Button)(Plug, "cmdSave").PerformClick(), Press("OK")))
+    End Sub
+
+    <Fact>
+    Public Sub Job3_AWorkplaceWithoutRoomIsSavedUnderItsOwnId()
+        SelectInView("900001-001-001-009-001")
+        Assert.Equal("Kein Raum gefunden", Find(Of Label)(Plug, "lbRKVID").Text)
+        Find(Of TextBox)(Plug, "tbKlappe").Text = "9715"
+        WithDialogs(Sub() Find(Of Button)(Plug, "cmdSave").PerformClick(), Press("OK"))
+        Assert.Equal("9715", Query("select klappe from T_FM_BELEG_APKLAPPEN_ZUWEISUNG where rkv_id = '900001-001-001-009-001'").Rows(0)(0))
     End Sub
 
     <Fact>
@@ -150,6 +161,10 @@ Public Class PlugInTests
         Assert.Equal({"Kein Telefon", "Kein PC", "Kein Mitarbeiter", "", "", ""},
                      {"Klappe", "pcname", "Mitarbeiter", "KlappeOhnePlatzhalter", "pcnameOhnePlatzhalter", "MitarbeiterOhnePlatzhalter"}.Select(Function(n) value("900001-001-001-001-002", n)))
         Assert.Contains("9711 | PC-A | Anna Test", Host.DrawingView.Items(0).ToString())
+        Query("insert into T_telvz_vwMitarbeiterErw values ('9006', 'Franz', 'Extern', 'Labor', '9716', '0.01', 'Gäste')")
+        Query("insert into T_FM_BELEG_APKLAPPEN_ZUWEISUNG (rkv_id, version_id, klappe) values ('900001-001-001-001-002', 902, '9716')")
+        Find(Of Button)(Plug, "cmdLoadAlle").PerformClick()
+        Assert.Equal({"9716", "Kein Mitarbeiter"}, {value("900001-001-001-001-002", "Klappe"), value("900001-001-001-001-002", "Mitarbeiter")})
     End Sub
 
     <Fact>
