@@ -190,14 +190,13 @@ Public Class APZuwMain
                         Dim dt As DataTable = m_datasource.RunQuery(sql)
                         Dim sqlRKVID As String
 
+                        ' cmdSave_Click uses this Tag as the workplace key.
+                        lbRKVID.Tag = Element.RKVId
                         If (dt.Rows.Count > 0) Then
                             sqlRKVID = Element.RKVId + "   TSNR:" + dt.Rows(0)("tuersnr").ToString + "   Nutzung:" + dt.Rows(0)("nutzung").ToString
                             lbRKVID.Text = sqlRKVID
-                            ' cmdSave_Click uses this Tag as the workplace key.
-                            lbRKVID.Tag = Element.RKVId
                         Else
                             lbRKVID.Text = "Kein Raum gefunden"
-                            lbRKVID.Tag = Element.RKVId
                         End If
 
                         tbKlappe.Enabled = True
