@@ -105,7 +105,7 @@ Public Class APZuwMain
         Me.ContainerFormMenu.Visible = False
         ' The container form's minimum size is the control's minimum plus 10 in width and 30 in
         ' height.
-        Me.ContainerForm.MinimumSize = New Size(Me.MinimumSize.Width + DOC_WID_ITEM, Me.MinimumSize.Height + 30)
+        Me.ContainerForm.MinimumSize = New Size(Me.MinimumSize.Width + 10, Me.MinimumSize.Height + 30)
         Me.ContainerForm.Icon = System.Drawing.Icon.FromHandle(My.Resources.PlugInIcon.GetHicon)
 
         Me.panKUInv.Visible = True
@@ -266,9 +266,9 @@ Public Class APZuwMain
                 Dim x As Integer = 1
 
                 ' Five nested rectangles, each 1 pixel further inside, form a 5-pixel frame. The
-                ' outer one is width + 10 wide (DOC_WID_ITEM is 10), and each later fill covers
-                ' the inner part of the previous one.
-                e.Graphics.FillRectangle(Brushes.Brown, point.X - 5 * x, point.Y - 5 * x, width + DOC_WID_ITEM * x, height + DOC_WID_ITEM * x)
+                ' outer one is width + 10 wide, and each later fill covers the inner part of the
+                ' previous one.
+                e.Graphics.FillRectangle(Brushes.Brown, point.X - 5 * x, point.Y - 5 * x, width + 10 * x, height + 10 * x)
 
                 e.Graphics.FillRectangle(Brushes.BurlyWood, point.X - 4 * x, point.Y - 4 * x, width + 8 * x, height + 8 * x)
 
@@ -289,11 +289,11 @@ Public Class APZuwMain
 
         Try
 
-            Call FMCommon.AddTextboxColumnToDG(dgArbeitsplatz, "colRKVID", "RKVID", "rkv_id", DOC_WID_ITEM, 150, DataGridViewAutoSizeColumnsMode.None, True, True)
-            Call FMCommon.AddTextboxColumnToDG(dgArbeitsplatz, "colTuersnr", "TUERSNR", "tuersnr", DOC_WID_ITEM, 70, DataGridViewAutoSizeColumnsMode.None, True, True)
-            Call FMCommon.AddTextboxColumnToDG(dgArbeitsplatz, "colNutzung", "Nutzung", "nutzung", DOC_WID_ITEM, 150, DataGridViewAutoSizeColumnsMode.None, True, True)
-            Call FMCommon.AddTextboxColumnToDG(dgArbeitsplatz, "colKlappe", "Klappe", "klappe", DOC_WID_ITEM, 150, DataGridViewAutoSizeColumnsMode.None, False, False)
-            Call FMCommon.AddTextboxColumnToDG(dgArbeitsplatz, "colKlappeMitName", "Klappe", "klappeMitName", DOC_WID_ITEM, 150, DataGridViewAutoSizeColumnsMode.None, False, True)
+            Call FMCommon.AddTextboxColumnToDG(dgArbeitsplatz, "colRKVID", "RKVID", "rkv_id", 10, 150, DataGridViewAutoSizeColumnsMode.None, True, True)
+            Call FMCommon.AddTextboxColumnToDG(dgArbeitsplatz, "colTuersnr", "TUERSNR", "tuersnr", 10, 70, DataGridViewAutoSizeColumnsMode.None, True, True)
+            Call FMCommon.AddTextboxColumnToDG(dgArbeitsplatz, "colNutzung", "Nutzung", "nutzung", 10, 150, DataGridViewAutoSizeColumnsMode.None, True, True)
+            Call FMCommon.AddTextboxColumnToDG(dgArbeitsplatz, "colKlappe", "Klappe", "klappe", 10, 150, DataGridViewAutoSizeColumnsMode.None, False, False)
+            Call FMCommon.AddTextboxColumnToDG(dgArbeitsplatz, "colKlappeMitName", "Klappe", "klappeMitName", 10, 150, DataGridViewAutoSizeColumnsMode.None, False, True)
             Call FMCommon.AddTextboxColumnToDG(dgArbeitsplatz, "colAnmerkung", "Name manuell", "Anmerkung", 250, 180, DataGridViewAutoSizeColumnsMode.None, False, True)
             Call FMCommon.AddTextboxColumnToDG(dgArbeitsplatz, "colPCName", "PC-Name", "pcname", 250, 180, DataGridViewAutoSizeColumnsMode.None, False, True)
 
@@ -753,11 +753,11 @@ Public Class APZuwMain
 
                             ' A name is set only for persons whose perstype equals 10, the same
                             ' value the grid filter uses; an employee without person record has none.
-                            If Not IsDBNull(dr_Anzeige("perstype")) AndAlso dr_Anzeige("perstype") = DOC_WID_ITEM Then
+                            If Not IsDBNull(dr_Anzeige("perstype")) AndAlso dr_Anzeige("perstype") = 10 Then
                                 If Not IsDBNull(dt.Rows(0)("ausdat")) Or dt.Rows(0)("ausdat").ToString.Length > 0 Then
                                     MitarbeiterName = dt.Rows(0)("ident").ToString + " (Austritt" & dt.Rows(0)("ausdat") & ")"
                                 Else
-                                    If dr_Anzeige("perstype") = DOC_WID_ITEM Then
+                                    If dr_Anzeige("perstype") = 10 Then
                                         MitarbeiterName = dt.Rows(0)("ident").ToString
                                     End If
                                 End If
