@@ -188,13 +188,11 @@ Public Class APZuwMain
                         sql += "	where GEWERK_ID = 196 and END_DATE is null and RKV_ID ='" + Replace(Element.RKVId, "'", "''") + "')" + vbNewLine
 
                         Dim dt As DataTable = m_datasource.RunQuery(sql)
-                        Dim sqlRKVID As String
 
                         ' cmdSave_Click uses this Tag as the workplace key.
                         lbRKVID.Tag = Element.RKVId
                         If (dt.Rows.Count > 0) Then
-                            sqlRKVID = Element.RKVId + "   TSNR:" + dt.Rows(0)("tuersnr").ToString + "   Nutzung:" + dt.Rows(0)("nutzung").ToString
-                            lbRKVID.Text = sqlRKVID
+                            lbRKVID.Text = Element.RKVId + "   TSNR:" + dt.Rows(0)("tuersnr").ToString + "   Nutzung:" + dt.Rows(0)("nutzung").ToString
                         Else
                             lbRKVID.Text = "Kein Raum gefunden"
                         End If
@@ -315,8 +313,7 @@ Public Class APZuwMain
 #End Region
     Private Sub LoadData()
         Try
-            Dim item As String
-            item = ""
+            Dim item As String = ""
             ' This builds a quoted, comma-separated list with single quotes doubled. For example,
             ' A and B'C become 'A','B''C'. An empty m_List gives an empty string, and no query is
             ' run.
@@ -337,8 +334,7 @@ Public Class APZuwMain
                 ' a person match have NULL perstype, so the filter drops them as well. PublishInfo
                 ' still receives every row of dt_Daten.
                 dv.RowFilter = "perstype = 10"
-                Dim dt_AP As DataTable = dv.ToTable()
-                m_dtAP = dt_AP
+                m_dtAP = dv.ToTable()
                 Call DataGridViewServiceProvider.Fill(dgArbeitsplatz, m_dtAP)
                 ' This resets every row to Unchanged after filling. cmdSaveDT_Click saves only
                 ' rows whose state later becomes Modified.
@@ -458,7 +454,7 @@ Public Class APZuwMain
     End Sub
     Private Sub cmdSave_Click(sender As Object, e As EventArgs) Handles cmdSave.Click
         Try
-            Speichern(lbRKVID.Tag, tbKlappe.Text.ToString, tbPCName.Text.ToString, "")
+            Speichern(lbRKVID.Tag, tbKlappe.Text, tbPCName.Text, "")
             MsgBox("Speichern erfolgreich", MsgBoxStyle.Information)
             LoadData()
 
@@ -482,7 +478,6 @@ Public Class APZuwMain
 
     Private Sub cmdSaveDT_Click(sender As Object, e As EventArgs) Handles cmdSaveDT.Click
         Try
-            Dim dt As DataTable = dgArbeitsplatz.DataSource
             ' The loop runs over m_dtAP, the table bound to the grid, and sends only Modified rows
             ' to Speichern.
             For Each dr As DataRow In m_dtAP.Rows
@@ -765,11 +760,11 @@ Public Class APZuwMain
                         End If
 
                         'Eigenschaft - Mitarbeiter anfügen
-                        PropVal = New PropertyValue("Mitarbeiter", MitarbeiterName.ToString.IfEmpty(nouser), "Mitarbeiter", "Arbeitsplatz", "Mitarbeiter", GetType(String).FullName)
+                        PropVal = New PropertyValue("Mitarbeiter", MitarbeiterName.IfEmpty(nouser), "Mitarbeiter", "Arbeitsplatz", "Mitarbeiter", GetType(String).FullName)
                         Eigenschaften.Add(PropVal.Name, PropVal)
 
                         'Eigenschaft - Mitarbeiter anfügen
-                        PropVal = New PropertyValue("MitarbeiterOhnePlatzhalter", MitarbeiterName.ToString, "Mitarbeiter (ohne Platzhalter)", "Arbeitsplatz", "Mitarbeiter", GetType(String).FullName)
+                        PropVal = New PropertyValue("MitarbeiterOhnePlatzhalter", MitarbeiterName, "Mitarbeiter (ohne Platzhalter)", "Arbeitsplatz", "Mitarbeiter", GetType(String).FullName)
                         Eigenschaften.Add(PropVal.Name, PropVal)
 
                     Else

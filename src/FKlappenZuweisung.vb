@@ -68,9 +68,7 @@ Public Class FKlappenZuweisung
         ' then last name.
         Dim sSQL As String = "SELECT erw.Id as pnr, erw.Vorname + ' ' + erw.Nachname as ident, erw.HauptNrBez,erw.Klappe,erw.Zimmer,erw.Abteilung,'Auswahl' as auswahl  FROM T_telvz_vwMitarbeiterErw erw order by ident"
 
-        Dim tbl As DataTable = m_ds.RunQuery(sSQL)
-
-        m_Pers = tbl
+        m_Pers = m_ds.RunQuery(sSQL)
 
         dgpers.DataSource = m_Pers
     End Sub

@@ -134,8 +134,7 @@ Public Class KlappeSearchProvider
                 ' order: rows A,B,C are inserted as C, then B before it, then A, giving A,B,C.
                 For i As Integer = dt.Rows.Count - 1 To 0 Step -1
                     Dim row = dt.Rows(i)
-                    Dim ent As New SearchResultEntryForDataRow(row)
-                    ent = New SearchResultEntryForDataRow(row,
+                    Dim ent As New SearchResultEntryForDataRow(row,
                     New ISH.Search.IAttachedBase() {
                     New RKVElement("Gehe zum Arbeitsplatz" & row("rkv_id"), CStr(row("rkv_id")))
                     })
