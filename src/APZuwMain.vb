@@ -74,7 +74,7 @@ Public Class APZuwMain
         RegisterSearchProvider()
     End Sub
     Private Sub LoadHeader()
-        Dim m_Header As New ucHeader
+        m_Header = New ucHeader
         panTop.Controls.Add(m_Header)
         m_Header.Title = "Klappe zu Arbeitsplatz"
         m_Header.ShowReports = m_SecPolicy.AllowRead
@@ -637,16 +637,16 @@ Public Class APZuwMain
     ''' <param name="e"></param>
     ''' <remarks></remarks>
     Private Sub ArrangeReportWindows(sender As Object, e As EventArgs)
-        Dim sengr As Screen = Screen.FromHandle(DirectCast(sender, BLL.LROOE.FReports).Handle)
+        Dim reportScreen As Screen = Screen.FromHandle(DirectCast(sender, BLL.LROOE.FReports).Handle)
         ' The working area is split evenly among the report windows. With 1920 pixels and 3
         ' windows, each is 640 wide, placed left to right.
-        Dim wid As Integer = CInt(sengr.WorkingArea.Width / m_ReportWindows.Count)
+        Dim wid As Integer = CInt(reportScreen.WorkingArea.Width / m_ReportWindows.Count)
 
         Dim i As Integer = 0
         For Each frm As Form In m_ReportWindows.Values
             frm.WindowState = FormWindowState.Normal
             frm.Location = New Drawing.Point(wid * i, 0)
-            frm.Size = New Drawing.Size(wid, sengr.WorkingArea.Height)
+            frm.Size = New Drawing.Size(wid, reportScreen.WorkingArea.Height)
             i += 1
         Next
     End Sub
@@ -699,7 +699,7 @@ Public Class APZuwMain
     End Function
 
     'Publish Information
-    Public Function PublishInfo(ByVal dt_Daten As DataTable)
+    Public Sub PublishInfo(ByVal dt_Daten As DataTable)
         Try
 
             Dim Eigenschaften As Dictionary(Of String, PropertyValue)
@@ -809,7 +809,7 @@ Public Class APZuwMain
 
         End Try
 
-    End Function
+    End Sub
 
     Private Sub cmdLoadAlle_Click(sender As Object, e As EventArgs) Handles cmdLoadAlle.Click
         Try
