@@ -13,7 +13,7 @@ Public Class HostTests
     End Property
 
     <Fact>
-    Public Sub Job2_SelectingAWorkplaceShowsItsRoomAndAssignment()
+    Public Sub SelectingAWorkplaceShowsItsRoomAndAssignment()
         SelectInView("900001-001-001-001-001")
         Assert.Equal("900001-001-001-001-001   TSNR:0.01   Nutzung:Büro", Label)
         Assert.Equal({"9711", "PC-A"}, {Find(Of TextBox)(Plug, "tbKlappe").Text, Find(Of TextBox)(Plug, "tbPCName").Text})
@@ -25,7 +25,7 @@ Public Class HostTests
     End Sub
 
     <Fact>
-    Public Sub Job2_WorkplaceWithoutRoomOrSeveralObjects()
+    Public Sub WorkplaceWithoutRoomOrSeveralObjects()
         SelectInView("900001-001-001-009-001")
         Assert.Equal("Kein Raum gefunden", Label)
         Assert.Equal("", Find(Of TextBox)(Plug, "tbKlappe").Text)
@@ -35,7 +35,7 @@ Public Class HostTests
     End Sub
 
     <Fact>
-    Public Sub Job7_ShowWorkplaceZoomsToAndSelectsIt()
+    Public Sub ShowWorkplaceZoomsToAndSelectsIt()
         RightClickCell(Grid, "colRKVID", 1)
         Grid.ContextMenuStrip.Items("ArbeitsplatzAnzeigenToolStripMenuItem").PerformClick()
         Dim selected = XMLDoc.CurrentXMLDoc.GraphDoc.Selection.Cast(Of ISHGBase)().Single()
@@ -45,7 +45,7 @@ Public Class HostTests
     End Sub
 
     <Fact>
-    Public Sub Job9_HostSearchGoesFromTypedTextToTheWorkplace()
+    Public Sub HostSearchGoesFromTypedTextToTheWorkplace()
         Dim search As New SearchForm(Host.Manager)
         search.Show()
         search.SearchText.Text = "900001-001-001-002-001"
@@ -58,14 +58,14 @@ Public Class HostTests
     End Sub
 
     <Fact>
-    Public Sub Job10_AnotherDrawingIsLoadedAndGetsTheDrawDelegate()
+    Public Sub AnotherDrawingIsLoadedAndGetsTheDrawDelegate()
         Host.OpenDrawing(Path("test2.rkvv"))
         Assert.Equal({"900001-002-001-001-001"}, GridIds())
         Assert.True(XMLDoc.CurrentXMLDoc.GraphDoc.ExternalDrawDelegates.ContainsKey("KUM"))
     End Sub
 
     <Fact>
-    Public Sub Job11_AnotherActiveProjectGivesTheDataSourceAnew()
+    Public Sub AnotherActiveProjectGivesTheDataSourceAnew()
         Dim before = Field(Of ISHDataSource)(Plug, "m_datasource")
         XMLProject.ActiveProject = New XMLProject("ohne Datenquelle")
         Assert.Same(before, Field(Of ISHDataSource)(Plug, "m_datasource"))

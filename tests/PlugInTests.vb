@@ -12,7 +12,7 @@ Public Class PlugInTests
     End Function
 
     <Fact>
-    Public Sub Job1_OpenShowsHeaderColumnsAndRowsAndJoinsTheHost()
+    Public Sub OpenShowsHeaderColumnsAndRowsAndJoinsTheHost()
         Assert.Equal("Klappe zu Arbeitsplatz", Header().Title)
         Assert.True(Header().ShowReports)
         Assert.Equal({"colRKVID", "colTuersnr", "colNutzung", "colKlappe", "colKlappeMitName", "colAnmerkung", "colPCName", "colAuswahl"},
@@ -26,7 +26,7 @@ Public Class PlugInTests
     End Sub
 
     <Fact>
-    Public Sub Job1_WithoutReadRightTheReportsButtonIsHidden()
+    Public Sub WithoutReadRightTheReportsButtonIsHidden()
         LROOESecurityProvider.DeniedRead.Add(APZuwMain.ProvidedName)
         Plug.ContainerForm.Close()
         Plug = DirectCast(Host.Manager.LoadPlugIn(GetType(APZuwMain)), APZuwMain)
@@ -34,7 +34,7 @@ Public Class PlugInTests
     End Sub
 
     <Fact>
-    Public Sub Job3_SaveInsertsThenUpdatesTheSelectedWorkplace()
+    Public Sub SaveInsertsThenUpdatesTheSelectedWorkplace()
         SelectInView("900001-001-001-001-002")
         Find(Of TextBox)(Plug, "tbKlappe").Text = "9714"
         Find(Of TextBox)(Plug, "tbPCName").Text = "PC-B"
@@ -50,7 +50,7 @@ Public Class PlugInTests
     End Sub
 
     <Fact>
-    Public Sub Job3_AWorkplaceWithoutRoomIsSavedUnderItsOwnId()
+    Public Sub AWorkplaceWithoutRoomIsSavedUnderItsOwnId()
         SelectInView("900001-001-001-009-001")
         Assert.Equal("Kein Raum gefunden", Find(Of Label)(Plug, "lbRKVID").Text)
         Find(Of TextBox)(Plug, "tbKlappe").Text = "9715"
@@ -59,7 +59,7 @@ Public Class PlugInTests
     End Sub
 
     <Fact>
-    Public Sub Job4_GridEditsAreSavedAndReloaded()
+    Public Sub GridEditsAreSavedAndReloaded()
         Grid.CurrentCell = Grid.Rows(1).Cells("colPCName")
         Grid.BeginEdit(False)
         Grid.EditingControl.Text = "PC-NEU"
@@ -73,7 +73,7 @@ Public Class PlugInTests
     End Sub
 
     <Fact>
-    Public Sub Job5_LoadAllBringsEveryWorkplaceOfTheDrawing()
+    Public Sub LoadAllBringsEveryWorkplaceOfTheDrawing()
         Query("insert into T_FM_BELEG_APKLAPPEN_ZUWEISUNG (rkv_id, version_id, klappe) values ('900001-001-001-001-002', 902, '9714')")
         Find(Of Button)(Plug, "cmdLoadAlle").PerformClick()
         Assert.Equal({"900001-001-001-001-001", "900001-001-001-001-002", "900001-001-001-002-001"}, GridIds())
@@ -91,20 +91,20 @@ Public Class PlugInTests
     End Function
 
     <Fact>
-    Public Sub Job6_PickingAnEmployeeAssignsHisKlappe()
+    Public Sub PickingAnEmployeeAssignsHisKlappe()
         Assert.Equal({"Speichern erfolgreich"}, PickEmployee("Dora Zwei"))
         Assert.Equal("9714", Query("select klappe from T_FM_BELEG_APKLAPPEN_ZUWEISUNG where rkv_id = '900001-001-001-001-001'").Rows(0)(0))
         Assert.Equal("9714 - Dora Zwei", Grid.Rows(0).Cells("colKlappeMitName").Value)
     End Sub
 
     <Fact>
-    Public Sub Job6_AnEmployeeWithoutKlappeSavesNothing()
+    Public Sub AnEmployeeWithoutKlappeSavesNothing()
         Assert.Empty(PickEmployee("Clara Ohne"))
         Assert.Equal("9711", Query("select klappe from T_FM_BELEG_APKLAPPEN_ZUWEISUNG where rkv_id = '900001-001-001-001-001'").Rows(0)(0))
     End Sub
 
     <Fact>
-    Public Sub Job8_TickedAssignmentsOfGoneWorkplacesAreDeletedAfterYes()
+    Public Sub TickedAssignmentsOfGoneWorkplacesAreDeletedAfterYes()
         Dim gone = "900001-001-001-002-009"
         Dim listed As String() = Nothing
         Dim texts = WithDialogs(Sub() Find(Of Button)(Plug, "cmdVerwaltung").ContextMenuStrip.Items("cmnuAP").PerformClick(),
@@ -137,7 +137,7 @@ Public Class PlugInTests
     End Function
 
     <Fact>
-    Public Sub Job9_SearchFiltersWithWildcardAndNeedsReadRight()
+    Public Sub SearchFiltersWithWildcardAndNeedsReadRight()
         Dim result = Search("Klappe", "971*")
         Assert.Equal({"900001-001-001-001-001", "900001-001-001-002-001", "900001-002-001-001-001"},
                      result.Entries.Select(Function(e) CStr(e.Row("rkv_id"))).OrderBy(Function(id) id))
@@ -153,7 +153,7 @@ Public Class PlugInTests
     End Sub
 
     <Fact>
-    Public Sub Job12_PublishesPropertiesWithPlaceholdersAndTheViewShowsThem()
+    Public Sub PublishesPropertiesWithPlaceholdersAndTheViewShowsThem()
         Dim published = Host.Manager.Published("ISHPlugIn.LROOEDataCollector")
         Dim value = Function(id As String, name As String) published(id)(name).Value
         Assert.Equal({"9711", "PC-A", "Anna Test"}, {value("900001-001-001-001-001", "Klappe"), value("900001-001-001-001-001", "pcname"), value("900001-001-001-001-001", "Mitarbeiter")})
@@ -168,7 +168,7 @@ Public Class PlugInTests
     End Sub
 
     <Fact>
-    Public Sub Job14_GetDWFPathReplacesTheDrawingExtension()
+    Public Sub GetDWFPathReplacesTheDrawingExtension()
         Assert.Equal("C:\plaene\plan.dwf", Plug.GetDWFPath("C:\plaene\plan.rkvv.gzip"))
     End Sub
 End Class

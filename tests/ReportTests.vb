@@ -11,7 +11,7 @@ Public Class ReportTests
     End Function
 
     <Fact>
-    Public Sub Job13_ReportWindowsAreArrangedFollowTheSelectionAndCloseWithTheContainer()
+    Public Sub ReportWindowsAreArrangedFollowTheSelectionAndCloseWithTheContainer()
         Dim reports = OpenReports(2)
         Assert.Equal(2, reports.Count)
         Find(Of Button)(reports(1), "cmdArrange").PerformClick()
@@ -26,7 +26,7 @@ Public Class ReportTests
     End Sub
 
     <Fact>
-    Public Sub Job13_AClosedReportWindowLeavesTheArrangement()
+    Public Sub AClosedReportWindowLeavesTheArrangement()
         Dim reports = OpenReports(2)
         reports(0).Close()
         Find(Of Button)(reports(1), "cmdArrange").PerformClick()
